@@ -172,6 +172,7 @@ Partial Public Class frmMain
         Me.gunaBtn6.PressedColor = System.Drawing.Color.FromArgb(CType(CType(221, Byte), Integer), CType(CType(63, Byte), Integer), CType(CType(0, Byte), Integer))
         Me.gunaBtn6.ShadowDecoration.Parent = Me.gunaBtn6
         Me.gunaBtn6.Size = New System.Drawing.Size(98, 24)
+        Me.gunaBtn6.Text = "Community"
         Me.gunaBtn6.TabIndex = 100
         '
         'gunaBtn5
@@ -193,6 +194,7 @@ Partial Public Class frmMain
         Me.gunaBtn5.PressedColor = System.Drawing.Color.FromArgb(CType(CType(221, Byte), Integer), CType(CType(63, Byte), Integer), CType(CType(0, Byte), Integer))
         Me.gunaBtn5.ShadowDecoration.Parent = Me.gunaBtn5
         Me.gunaBtn5.Size = New System.Drawing.Size(98, 24)
+        Me.gunaBtn5.Text = "Vote"
         Me.gunaBtn5.TabIndex = 99
         '
         'gunaBtn4
@@ -214,6 +216,7 @@ Partial Public Class frmMain
         Me.gunaBtn4.PressedColor = System.Drawing.Color.FromArgb(CType(CType(221, Byte), Integer), CType(CType(63, Byte), Integer), CType(CType(0, Byte), Integer))
         Me.gunaBtn4.ShadowDecoration.Parent = Me.gunaBtn4
         Me.gunaBtn4.Size = New System.Drawing.Size(98, 24)
+        Me.gunaBtn4.Text = "Forum"
         Me.gunaBtn4.TabIndex = 98
         '
         'gunaBtn3
@@ -235,6 +238,7 @@ Partial Public Class frmMain
         Me.gunaBtn3.PressedColor = System.Drawing.Color.FromArgb(CType(CType(221, Byte), Integer), CType(CType(63, Byte), Integer), CType(CType(0, Byte), Integer))
         Me.gunaBtn3.ShadowDecoration.Parent = Me.gunaBtn3
         Me.gunaBtn3.Size = New System.Drawing.Size(98, 24)
+        Me.gunaBtn3.Text = "Register"
         Me.gunaBtn3.TabIndex = 97
         '
         'btnOneA
@@ -257,6 +261,7 @@ Partial Public Class frmMain
         Me.btnOneA.PressedColor = System.Drawing.Color.FromArgb(CType(CType(221, Byte), Integer), CType(CType(63, Byte), Integer), CType(CType(0, Byte), Integer))
         Me.btnOneA.ShadowDecoration.Parent = Me.btnOneA
         Me.btnOneA.Size = New System.Drawing.Size(98, 24)
+        Me.btnOneA.Text = "Home"
         Me.btnOneA.TabIndex = 96
         '
         'btnTwoA
@@ -278,6 +283,7 @@ Partial Public Class frmMain
         Me.btnTwoA.PressedColor = System.Drawing.Color.FromArgb(CType(CType(221, Byte), Integer), CType(CType(63, Byte), Integer), CType(CType(0, Byte), Integer))
         Me.btnTwoA.ShadowDecoration.Parent = Me.btnTwoA
         Me.btnTwoA.Size = New System.Drawing.Size(98, 24)
+        Me.btnTwoA.Text = "News"
         Me.btnTwoA.TabIndex = 95
         '
         'lblSvrName

@@ -10,7 +10,7 @@ Public Class Form1
     Private curVer As String
     Private updatefilename As String
     Private fileUrl As String, svrversion As String, TimeLog2 = TimeOfDay.ToString("h-mm-ss tt")
-    Private server = "https://updates.example/patch/launcher/"
+    Private server = frmMain.PatchServer & "launcher/"
     Private newsurl, website, svrip, svrport, servername, progColorR, progColorG, progColorB, exec, param As String
     Private dlError As Boolean
     Private WithEvents clUpdater As WebFileDownloader
@@ -90,7 +90,7 @@ Public Class Form1
         status.Text = "An error has occured during downloading of update."
     End Sub
 
-    Private Sub _Downloader_AmountDownloadedChanged(iNewProgress As Long) Handles clUpdater.AmountDownloadedChanged
+    Private Sub _Downloader_AmountDownloadedChanged(iNewProgress As Long, speed As Double) Handles clUpdater.AmountDownloadedChanged
         progMain.Value = Convert.ToInt32(iNewProgress)
         status.Text = "Updating to version: " & svrversion & " - " & WebFileDownloader.FormatFileSize(iNewProgress) & " of " & WebFileDownloader.FormatFileSize(progMain.Maximum)
         Application.DoEvents()
@@ -106,14 +106,14 @@ Public Class Form1
                 version = node.Element("version").Value
                 Dim filename = node.Element("file").Value
                 updatefilename = filename
-                Dim svrversion = version
+                svrversion = version
                 Dim filePath As String = server + filename
                 Dim fileDestination = ResolveUnderRoot(filename)
                 If svrversion > Convert.ToDouble(curVer) Then
-                    Using Client As New WebClient()
-                        Client.DownloadFile(New Uri(filePath), fileDestination)
-
-                    End Using
+                    clUpdater = New WebFileDownloader()
+                    If Not clUpdater.DownloadFileWithProgress(filePath, fileDestination) Then
+                        Throw New IOException("Failed to download " & filePath)
+                    End If
                     Ini.INIWrite(Root + "Velsano.ini", "Version", "local", svrversion)
                     StartClient()
                     Thread.Sleep(3000)
@@ -135,7 +135,7 @@ Public Class Form1
         Try
             Dim cAppStart As New Process()
             With cAppStart.StartInfo
-                .FileName = (Application.StartupPath & "\" & exec)
+                .FileName = Path.Combine(Application.StartupPath, exec)
                 .Arguments = param
                 .UseShellExecute = False
                 .RedirectStandardError = True
