@@ -89,17 +89,17 @@ Public Class LauncherTests
         Run(Sub()
                 Dim server = NewServer()
                 If fileMissing Then
-                    AddList(server, "vanilla/updates.xml", "1:patch-1.txt")
-                    File.Delete(Path.Combine(server, "vanilla", "patch-1.txt"))
+                    AddList(server, "classic/updates.xml", "1:patch-1.txt")
+                    File.Delete(Path.Combine(server, "classic", "patch-1.txt"))
                 Else
                     server = Path.Combine(server, "unreachable")
                 End If
                 Using launcher = Start(server)
-                    Install("Vanilla")
-                    Assert.Equal(launcher.generalerror, Choose(launcher, 0).Text)
+                    Install("Classic")
+                    Assert.Equal(launcher.generalerror, Choose(launcher, 1).Text)
                     Assert.False(Find(Of Button)(launcher, "gunaBtnPlay").Enabled)
-                    Assert.Equal("0", Ini.INIRead(Root & "Velsano.ini", "Vanilla", "local"))
-                    Assert.Contains("DOWNLOADING VANILLA WOW UPDATE", ErrorLog(Root))
+                    Assert.Equal("0", Ini.INIRead(Root & "Velsano.ini", "Classic", "local"))
+                    Assert.Contains("DOWNLOADING CLASSIC WOW UPDATE", ErrorLog(Root))
                 End Using
             End Sub)
     End Sub

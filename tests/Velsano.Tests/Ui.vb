@@ -18,7 +18,6 @@ Module Ui
 
     Private Function StartUiThread() As Thread
         Dim t As New Thread(Sub()
-                                SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
                                 For Each body In Bodies.GetConsumingEnumerable()
                                     body()
                                 Next
@@ -33,6 +32,9 @@ Module Ui
         Using done As New ManualResetEventSlim()
             Bodies.Add(Sub()
                            Try
+                               If SynchronizationContext.Current Is Nothing Then
+                                   SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+                               End If
                                body()
                            Catch ex As Exception
                                failure = ExceptionDispatchInfo.Capture(ex)

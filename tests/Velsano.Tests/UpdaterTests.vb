@@ -68,6 +68,7 @@ Public Class UpdaterTests
         Finally
             If Not updater.HasExited Then updater.Kill()
         End Try
+        Assert.Equal("1000", Ini.INIRead(Path.Combine(folder, "Velsano.ini"), "Version", "local"))
         Assert.False(File.Exists(Path.Combine(folder, "started.txt")))
     End Sub
 
