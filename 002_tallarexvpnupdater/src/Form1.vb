@@ -138,7 +138,6 @@ Public Class Form1
                 .FileName = Path.Combine(Application.StartupPath, exec)
                 .Arguments = param
                 .UseShellExecute = False
-                .RedirectStandardError = True
                 .WorkingDirectory = Application.StartupPath
             End With
             cAppStart.Start()
