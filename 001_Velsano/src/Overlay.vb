@@ -29,10 +29,9 @@ Public Class Overlay
 
         ' Oscurecer la imagen. El valor op corresponde al alfa
         ' y puede tomar valores entre 0 y 255.
-        Using gr As Graphics = Graphics.FromImage(bmp)
+        Using gr As Graphics = Graphics.FromImage(bmp), brush As New SolidBrush(Color.FromArgb(op, Color.Black))
             ' Alpha outside 0 to 255 throws; for example, 128 darkens the capture by about half.
-            gr.FillRectangle(New SolidBrush(Color.FromArgb(op, Color.Black)),
-                             theform.DisplayRectangle)
+            gr.FillRectangle(brush, theform.DisplayRectangle)
         End Using
 
         Return bmp

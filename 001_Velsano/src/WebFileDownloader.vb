@@ -93,6 +93,9 @@ Public Class WebFileDownloader
         Catch ex As Exception
             RaiseEvent FileDownloadFailed(ex)
             Return False
+        Finally
+            ' A cancel stops only the download it reaches, so the next one runs.
+            cancelRequested = False
         End Try
 
     End Function

@@ -116,6 +116,9 @@ Public Class Form1
                     End If
                     Ini.INIWrite(Root + "Velsano.ini", "Version", "local", svrversion)
                     StartClient()
+                    ' StartClient ends the program once the client runs, so it returns only after
+                    ' showing its failure, which the completion handler must not repeat.
+                    dlError = True
                     Thread.Sleep(3000)
                     Exit For
                 End If

@@ -72,7 +72,7 @@ Public Class PartsTests
     End Sub
 
     <Fact>
-    Public Sub ACancelledDownloadReturnsFalseAndLeavesNoFile()
+    Public Sub ACancelledDownloadReturnsFalseAndLeavesNoFileAndTheNextOneRuns()
         Dim server = NewServer()
         File.WriteAllText(Path.Combine(server, "file.bin"), "data")
         Dim target = Path.Combine(server, "copy.bin")
@@ -80,6 +80,8 @@ Public Class PartsTests
         downloader.CancelDownload()
         Assert.False(downloader.DownloadFileWithProgress(Address(server) & "file.bin", target))
         Assert.False(File.Exists(target))
+        Assert.True(downloader.DownloadFileWithProgress(Address(server) & "file.bin", target))
+        Assert.Equal("data", File.ReadAllText(target))
     End Sub
 
     <Fact>
