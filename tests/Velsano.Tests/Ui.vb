@@ -17,6 +17,9 @@ Module Ui
     Private ReadOnly UiThread As Thread = StartUiThread()
 
     Private Function StartUiThread() As Thread
+        ' Under Mono with no sound device, each sound of a failure holds a pool thread for seconds;
+        ' with more pool threads ready, the next test's workers need not wait for them.
+        ThreadPool.SetMinThreads(16, 16)
         Dim t As New Thread(Sub()
                                 For Each body In Bodies.GetConsumingEnumerable()
                                     body()
