@@ -129,8 +129,6 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub bgUpdateWowVanilla_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgUpdateWowVanilla.RunWorkerCompleted
-        ' Holds True for the Case match below.
-        Dim tf = True
         Try
             If e.Cancelled = True Then
                 status.Text = "Download Canceled"
@@ -158,8 +156,8 @@ Partial Public Class frmMain
                     Case False
                         gunaBtnPlay.Enabled = False
                         status.Text = generalerror
-                    ' tf is always True, so this case leaves the state set above unchanged.
-                    Case tf
+                    ' This case leaves the state set above unchanged.
+                    Case True
                 End Select
             End If
 
