@@ -109,7 +109,7 @@ Public Class Form1
                 svrversion = version
                 Dim filePath As String = server + filename
                 Dim fileDestination = ResolveUnderRoot(filename)
-                If svrversion > Convert.ToDouble(curVer) Then
+                If svrversion > curVer Then
                     clUpdater = New WebFileDownloader()
                     If Not clUpdater.DownloadFileWithProgress(filePath, fileDestination) Then
                         Throw New IOException("Failed to download " & filePath)
