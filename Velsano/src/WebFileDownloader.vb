@@ -111,10 +111,10 @@ Public Class WebFileDownloader
             ' KB".
             Select Case Size
                 Case < KB : Return Size.ToString("N0") & " bytes"
-                Case < MB : Return (Size / 1024).ToString("N2") & " KB"
-                Case < GB : Return (Size / 1024 ^ 2).ToString("N2") & " MB"
-                Case < TB : Return (Size / 1024 ^ 3).ToString("N2") & " GB"
-                Case Else : Return (Size / 1024 ^ 4).ToString("N2") & " TB"
+                Case < MB : Return (Size / KB).ToString("N2") & " KB"
+                Case < GB : Return (Size / MB).ToString("N2") & " MB"
+                Case < TB : Return (Size / GB).ToString("N2") & " GB"
+                Case Else : Return (Size / TB).ToString("N2") & " TB"
             End Select
         Catch ex As Exception
             Return Size.ToString
