@@ -65,11 +65,11 @@ Public Class WebFileDownloader
                                 If stpWatch.ElapsedMilliseconds >= 1000 Then
                                     ' Kilobytes received since the last event, over at least
                                     ' 1000 ms; 2,048,000 bytes in that time gives 2000.
-                                    Dim pData As Double = (iBytesProcessed - bytesSinceLastNotification) / 1024
+                                    Dim speed As Double = (iBytesProcessed - bytesSinceLastNotification) / 1024
                                     bytesSinceLastNotification = iBytesProcessed
                                     stpWatch.Restart()
 
-                                    RaiseEvent AmountDownloadedChanged(iBytesProcessed, pData)
+                                    RaiseEvent AmountDownloadedChanged(iBytesProcessed, speed)
                                 End If
                             End If
 
